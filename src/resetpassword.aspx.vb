@@ -91,7 +91,7 @@ Partial Class Obsalia_resetpassword
         _passwordResetAnswer = txtAnswer.Text.Trim()
         _newPassword = txtNewPass.Text.Trim()
         rpPresenter.ResetPassword()
-        If String.IsNullOrEmpty(_resetPasswordResult) Then
+        If Not String.IsNullOrEmpty(_resetPasswordResult) Then
             lblResult.Text = _resetPasswordResult
         Else
             ' Any URL containing "cydetec" in any case goes to that login; every other URL goes
