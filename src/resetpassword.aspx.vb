@@ -26,7 +26,7 @@ Partial Class Obsalia_resetpassword
             Response.Redirect("Login.aspx")
         End If
 
-        Page.Title = Encoder.HtmlEncode((System.Configuration.ConfigurationManager.AppSettings("WebSiteName") + "Account Unlock Verification"))
+        Page.Title = Encoder.HtmlEncode(System.Configuration.ConfigurationManager.AppSettings("WebSiteName") + "Account Unlock Verification")
 
         _ticket = Request.QueryString("token")
 
